@@ -23,7 +23,7 @@ Public Class IndicatorTests
         Dim exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DiskStatus.exe")
         Using program As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
             Try
-                Threading.Thread.Sleep(4000)
+                Threading.Thread.Sleep(5000)
                 Assert.False(program.HasExited)
                 Using shot As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(shot)
                     g.CopyFromScreen(spot.X + 32, spot.Y + 32, 0, 0, shot.Size)

@@ -14,9 +14,13 @@ Module Ui
         Dim made As Control = Nothing
         Dim ready As New ManualResetEvent(False)
         Dim loopThread As New Thread(Sub()
-                                         made = New Control()
-                                         made.CreateControl()
-                                         ready.Set()
+                                         ' Set even when no display opens, so the tests fail instead of waiting.
+                                         Try
+                                             made = New Control()
+                                             made.CreateControl()
+                                         Finally
+                                             ready.Set()
+                                         End Try
                                          Application.Run()
                                      End Sub)
         loopThread.IsBackground = True

@@ -34,12 +34,18 @@ Module Ui
         Return Global.DiskStatus.My.MyProject.Forms
     End Function
 
+    ''' <summary>Runs f on the forms' thread; fails when that thread has stopped, as after a crash.</summary>
     Function OnUi(Of T)(ByVal f As Func(Of T)) As T
-        Return host.Invoke(f)
+        Dim pending As IAsyncResult = host.BeginInvoke(f)
+        Assert.True(pending.AsyncWaitHandle.WaitOne(10000), "The forms' thread does not answer.")
+        Return host.EndInvoke(pending)
     End Function
 
     Sub OnUi(ByVal a As Action)
-        host.Invoke(a)
+        OnUi(Function()
+                 a()
+                 Return True
+             End Function)
     End Sub
 
     ''' <summary>Polls cond on the forms' thread until it holds; False after timeoutMs.</summary>

@@ -38,8 +38,10 @@ Public Class SubForm
 
     '終了後後片付け、終了処理
     Private Sub StartForm_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
-        ' Stopped so no tick runs against a disposed form.
+        ' Stopped so no tick runs against a disposed form; the counters' handles are released.
         Timer1.Enabled = False
+        pc1.Dispose()
+        pc2.Dispose()
     End Sub
 
     '負荷状態確認し該当する背景画像で呼び出し画面の背景変える

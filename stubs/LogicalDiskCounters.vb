@@ -34,6 +34,7 @@ Namespace Global.System.Diagnostics
     End Class
 
     Friend Class PerformanceCounter
+        Inherits ComponentModel.Component
         Private ReadOnly column As Integer
         Private ReadOnly instanceName As String
         Private ReadOnly clock As New Stopwatch()

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 
 ''' <summary>
 ''' Disk activity and the drive choice, through the stand-in counters, fed from a diskstats file
@@ -54,8 +55,17 @@ Public Class DiskTests
         Dim main As MainForm = Start()
         Dim names As String() = OnUi(Function() main.ContextMenuStrip1.Items.Cast(Of ToolStripItem)().Select(Function(item) item.Text).ToArray())
         Assert.Equal({"sda", "sdb", "_Total"}, names)
+        Dim released As Integer = 0
+        OnUi(Sub()
+                 For Each name As String In {"pc1", "pc2"}
+                     Dim counter As ComponentModel.Component = DirectCast(GetType(SubForm).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Forms.SubForm), ComponentModel.Component)
+                     AddHandler counter.Disposed, Sub() released += 1
+                 Next
+             End Sub)
         Choose(main, 1, main.ContextMenuStrip1, "sdb")
         Assert.True(WaitFor(Function() InstanceName = "sdb"))
+        ' The closed SubForm's counters are released.
+        Assert.Equal(2, released)
         Assert.False(Shows(main, Function(data) data.PictureBox2.Image, "sda", 0, 100, 1500))
         Assert.True(Shows(main, Function(data) data.PictureBox2.Image, "sdb", 0, 100))
     End Sub

@@ -79,6 +79,7 @@ Public Class MainForm
     Private Sub SystemEvents_DisplaySettingChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim crrScr As Screen                        '各スクリーン
         MultiScreenNum = 0
+        If Screen.AllScreens.Length > UBound(MultiScreenData) Then ReDim Preserve MultiScreenData(Screen.AllScreens.Length)
         For Each crrScr In Screen.AllScreens        'すべてのスクリーンを列挙する
             MultiScreenNum = MultiScreenNum + 1
             ' Slots start at 1 so that DeskNum can index directly; slot 0 stays unused.

@@ -11,7 +11,7 @@ Module Module1
     Public DeskNum As Integer
     Public MultiScreenNum As Integer                                                'マルチスクリーン数
     ''' <summary>
-    ''' Indices run from 0 to 4. Only 1 to 4 are filled, so four screens fit.
+    ''' Slot 0 stays unused. There is room for four screens; the screen loops grow it when more are attached.
     ''' </summary>
     Public MultiScreenData(4) As MultiScreenStruct                                  'スクリーン個々の情報
     Public Structure MultiScreenStruct

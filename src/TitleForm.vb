@@ -27,6 +27,7 @@ Public Class TitleForm
         ' Reset before counting so the enumeration starts again at slot 1.
         MultiScreenNum = 0
         Dim crrScr As Screen                        '各スクリーン
+        If Screen.AllScreens.Length > UBound(MultiScreenData) Then ReDim Preserve MultiScreenData(Screen.AllScreens.Length)
         For Each crrScr In Screen.AllScreens        'すべてのスクリーンを列挙する
             MultiScreenNum = MultiScreenNum + 1
             With MultiScreenData(MultiScreenNum)

@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The splash, the indicator's place and its right-click menu. Xvfb gives two screens of different
-''' sizes, so a move to the second screen shows.
+''' The splash, the indicator's place and its right-click menu. Xvfb gives five screens, more than
+''' the screen table's first four slots; the first two differ in size, so a move to the second shows.
 ''' </summary>
 Public Class IndicatorTests
 
@@ -59,7 +59,7 @@ Public Class IndicatorTests
         Assert.Same(image, OnUi(Function() main.BackgroundImage))
         Assert.Equal(Corner(0, image.Size), Placed(main))
         Dim items As String() = OnUi(Function() main.ContextMenuStrip2.Items.Cast(Of ToolStripItem)().Select(Function(item) If(TypeOf item Is ToolStripSeparator, "-", item.Text)).ToArray())
-        Assert.Equal({"Screen:1", "Screen:2", "-", "終了"}, items)
+        Assert.Equal({"Screen:1", "Screen:2", "Screen:3", "Screen:4", "Screen:5", "-", "終了"}, items)
     End Sub
 
     <Fact>
@@ -84,7 +84,8 @@ Public Class IndicatorTests
     Public Sub DisplayChangeRereadsTheScreensAndReplacesTheIndicator()
         Dim main As MainForm = Start()
         MultiScreenNum = 0
-        Array.Clear(MultiScreenData, 0, MultiScreenData.Length)
+        ' The table as the program starts it, with four slots: a fifth screen is attached later.
+        MultiScreenData = New MultiScreenStruct(4) {}
         DeskNum = 2
         ' Mono does not raise SystemEvents.DisplaySettingsChanged, so the handler is called as the event would.
         Dim handler As MethodInfo = GetType(MainForm).GetMethod("SystemEvents_DisplaySettingChanged", BindingFlags.Instance Or BindingFlags.NonPublic)

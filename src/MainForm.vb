@@ -133,6 +133,7 @@ Public Class MainForm
             Me.Close()
             Exit Sub
         End If
+        If TypeOf e.ClickedItem Is ToolStripSeparator Then Exit Sub
         ' For example, "Screen:2" gives 2.
         DeskNum = CInt(Str.Substring(Str.Length - 1))           'スクリーン番号にする
         SetPosition()

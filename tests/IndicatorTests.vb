@@ -69,6 +69,10 @@ Public Class IndicatorTests
         Assert.True(WaitFor(Function() DeskNum = 2))
         Assert.Equal(Corner(1, main.Size), Placed(main))
         Assert.NotEqual(Corner(0, main.Size), Placed(main))
+        ' The separator has no text; a click on it leaves the indicator where it is.
+        Choose(main, 3, main.ContextMenuStrip2, "")
+        Assert.True(WaitFor(Function() Not main.ContextMenuStrip2.Visible))
+        Assert.Equal(Corner(1, main.Size), Placed(main))
     End Sub
 
     <Fact>

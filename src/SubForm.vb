@@ -22,7 +22,7 @@ Public Class SubForm
     End Property
 
     '起動
-    Private Sub StartForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SubForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         
         Me.Visible = True
         ' Zero opacity and zero size leave the form only as a host for Timer1.
@@ -37,7 +37,7 @@ Public Class SubForm
     End Sub
 
     '終了後後片付け、終了処理
-    Private Sub StartForm_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub SubForm_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         ' Stopped so no tick runs against a disposed form; the counters' handles are released.
         Timer1.Enabled = False
         pc1.Dispose()

@@ -5,12 +5,12 @@ Public Class SubForm
     Const WS_EX_TOOLWINDOW = &H80
 
     '発生した負荷確認
-    Private pc1 As New System.Diagnostics.PerformanceCounter("LogicalDisk", "Disk Reads/Sec", InstanceName, ".")
+    Private ReadCounter As New System.Diagnostics.PerformanceCounter("LogicalDisk", "Disk Reads/Sec", InstanceName, ".")
     ''' <summary>
     ''' Both counters bind InstanceName on the local machine (".") when this instance is created.
     ''' Choosing another drive needs a new instance.
     ''' </summary>
-    Private pc2 As New System.Diagnostics.PerformanceCounter("LogicalDisk", "Disk Writes/Sec", InstanceName, ".")
+    Private WriteCounter As New System.Diagnostics.PerformanceCounter("LogicalDisk", "Disk Writes/Sec", InstanceName, ".")
 
     'タスクバーに表示しないツールウインドウにする
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
@@ -40,27 +40,27 @@ Public Class SubForm
     Private Sub SubForm_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         ' Stopped so no tick runs against a disposed form; the counters' handles are released.
         Timer1.Enabled = False
-        pc1.Dispose()
-        pc2.Dispose()
+        ReadCounter.Dispose()
+        WriteCounter.Dispose()
     End Sub
 
     '負荷状態確認し該当する背景画像で呼び出し画面の背景変える
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' A rate counter's first NextValue returns 0, so the first tick shows idle. CInt rounds,
         ' so 0.4 reads per second counts as none.
-        Dim Value As Integer = CInt(pc1.NextValue())        '取得
-        Dim Value2 As Integer = CInt(pc2.NextValue())
+        Dim Reads As Integer = CInt(ReadCounter.NextValue())        '取得
+        Dim Writes As Integer = CInt(WriteCounter.NextValue())
         ' With both values at zero or above, exactly one of the four cases applies on each tick.
-        If Value = 0 And Value2 = 0 Then                    'アイドル時
+        If Reads = 0 And Writes = 0 Then                    'アイドル時
             MainForm.BackgroundImage = DataForm.PictureBox1.Image                   '背景白で描画
         End If
-        If Value = 0 And Value2 > 0 Then                    '書き込み時
+        If Reads = 0 And Writes > 0 Then                    '書き込み時
             MainForm.BackgroundImage = DataForm.PictureBox2.Image                   '背景青で描画
         End If
-        If Value > 0 And Value2 = 0 Then                   '読み込み時
+        If Reads > 0 And Writes = 0 Then                   '読み込み時
             MainForm.BackgroundImage = DataForm.PictureBox3.Image                   '背景黄で描画
         End If
-        If Value > 0 And Value2 > 0 Then                   '混合書き時
+        If Reads > 0 And Writes > 0 Then                   '混合書き時
             MainForm.BackgroundImage = DataForm.PictureBox4.Image                   '背景赤で描画
         End If
     End Sub

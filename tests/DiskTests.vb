@@ -57,7 +57,7 @@ Public Class DiskTests
         Assert.Equal({"sda", "sdb", "_Total"}, names)
         Dim released As Integer = 0
         OnUi(Sub()
-                 For Each name As String In {"pc1", "pc2"}
+                 For Each name As String In {"ReadCounter", "WriteCounter"}
                      Dim counter As ComponentModel.Component = DirectCast(GetType(SubForm).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Forms.SubForm), ComponentModel.Component)
                      AddHandler counter.Disposed, Sub() released += 1
                  Next

@@ -47,9 +47,9 @@ Public Class MainForm
         Me.Visible = True
 
         'デフォルト値設定
-        Dim Myset As New PerformanceCounterCategory("LogicalDisk")        'カテゴリ取得
+        Dim DiskCategory As New PerformanceCounterCategory("LogicalDisk")        'カテゴリ取得
         Dim DriveNames() As String                          'ドライブレター用
-        DriveNames = Myset.GetInstanceNames()               'ディスク名称取得
+        DriveNames = DiskCategory.GetInstanceNames()        'ディスク名称取得
 
         ContextMenuStrip1.Items.Clear()                     'クリア
         ContextMenuStrip2.Items.Clear()                     'クリア
@@ -127,15 +127,15 @@ Public Class MainForm
     Private Sub ContextMenuStrip2_ItemClicked(ByVal sender As System.Object, _
                                               ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) _
                                               Handles ContextMenuStrip2.ItemClicked
-        Dim Str As String = e.ClickedItem.ToString()            '選択された表示先
-        If Str = "終了" Then
+        Dim Choice As String = e.ClickedItem.ToString()         '選択された表示先
+        If Choice = "終了" Then
             SubForm.Close()
             Me.Close()
             Exit Sub
         End If
         If TypeOf e.ClickedItem Is ToolStripSeparator Then Exit Sub
         ' For example, "Screen:2" gives 2.
-        DeskNum = CInt(Str.Substring(Str.Length - 1))           'スクリーン番号にする
+        DeskNum = CInt(Choice.Substring(Choice.Length - 1))     'スクリーン番号にする
         SetPosition()
     End Sub
 #End Region
